@@ -10,13 +10,16 @@ Public Class ConvertTests
     End Sub
 
     ''' <summary>
-    ''' A 515-byte image whose every field survives the listing: small bytes, with a 16-bit angle
-    ''' of 3000, a 16-bit TPS close of 4660 and a signed advance of -25.
+    ''' A 515-byte image whose every field survives the listing and Form1: small bytes, flags of
+    ''' 0 and 1, a 16-bit angle of 3000, a 16-bit TPS close of 4660 and a signed advance of -25.
     ''' </summary>
     Friend Shared Function MakeImage() As Byte()
         Dim eep(514) As Byte
         For n As Integer = 0 To 514
             eep(n) = n Mod 100
+        Next
+        For Each n As Integer In {335, 390, 391, 392, 404, 411, 514}
+            eep(n) = n Mod 2
         Next
         eep(2) = &HB8 : eep(3) = &HB
         eep(336) = &H34 : eep(337) = &H12
@@ -42,7 +45,7 @@ Public Class ConvertTests
         Assert.Contains(vbCrLf & "18: 4660 <TPS close>" & vbCrLf, listing)
         Assert.Contains(vbCrLf & "25: -2.5 <advance>" & vbCrLf, listing)
         Assert.Contains(vbCrLf & "28: 9600 9700 98 99 <power jet 1>" & vbCrLf, listing)
-        Assert.EndsWith(vbCrLf & "3b: 14 <pv sw>" & vbCrLf, listing)
+        Assert.EndsWith(vbCrLf & "3b: 0 <pv sw>" & vbCrLf, listing)
     End Sub
 
     ''' <summary>

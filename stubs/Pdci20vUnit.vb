@@ -5,7 +5,7 @@ Namespace DalveLin
 Public Class Pdci20vUnit
 
     ''' <summary>
-    ''' The file holding the EEPROM; no file reads as 515 zero bytes.
+    ''' The file holding the EEPROM; a missing file reads as 515 zero bytes.
     ''' </summary>
     Public EepromPath As String = "pdci20v.eep"
 

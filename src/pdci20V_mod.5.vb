@@ -453,8 +453,8 @@ Partial Module pdci20V_mod
 
         '  121: DA range... 7 bytes pdci-2
         For i = 0 To 6
-            ' Writes 100 into bytes 418 to 424.
-            dataArray(418 + i) = 100
+            ' Writes 100 into bytes 418 to 420 and 422 to 425, around the DAC offset unit at 421.
+            dataArray(If(i < 3, 418 + i, 419 + i)) = 100
         Next
 
         '  48: mirror ma units... 8 bytes pdci-2

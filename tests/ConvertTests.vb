@@ -68,7 +68,7 @@ Public Class ConvertTests
         For n As Integer = 0 To 514
             If Carried(n) Then Assert.True(eep(n) = dataArray(n), "byte " & n)
         Next
-        Assert.Equal({170, 0, 20, 5, 2, 100}, {dataArray(8), dataArray(9), dataArray(224), dataArray(332), dataArray(412), dataArray(418)}.Select(Function(b) CInt(b)))
+        Assert.Equal({170, 0, 20, 5, 2, 100, 0, 100}, {dataArray(8), dataArray(9), dataArray(224), dataArray(332), dataArray(412), dataArray(418), dataArray(421), dataArray(425)}.Select(Function(b) CInt(b)))
     End Sub
 
     <Fact>

@@ -230,11 +230,11 @@ Partial Module pdci20V_mod
         avrDataString = avrDataString + "16: " + dataIgnMap + " " + data1 + " <nr ign points>" + vbNewLine
 
         'tps enable
-        Dim TpsEn As String = CStr(0)
+        Dim TpsEn As String = "0"
         ' Flags are written as 1 only when Checked is True and as 0 in every other case. The same
         ' rule holds for keys 22, 23, 24, 2a, 2f and 3b.
         If Form1.TpsEnable.Checked = True Then
-            TpsEn = CStr(1)
+            TpsEn = "1"
         End If
         avrDataString = avrDataString + "17: " + TpsEn + " <enable TPS>" + vbNewLine
 
@@ -327,23 +327,23 @@ Partial Module pdci20V_mod
         avrDataString = avrDataString + "21: " + ShiftKillTime + " <kill time>" + vbNewLine
 
         'smart shift
-        Dim SmartShift As String = CStr(0)
+        Dim SmartShift As String = "0"
         If Form1.SmartShift.Checked = True Then
-            SmartShift = CStr(1)
+            SmartShift = "1"
         End If
         avrDataString = avrDataString + "22: " + SmartShift + " <smart shift>" + vbNewLine
 
         'tct mode
-        Dim TctMode As String = CStr(0)
+        Dim TctMode As String = "0"
         If Form1.TctMode.Checked = True Then
-            TctMode = CStr(1)
+            TctMode = "1"
         End If
         avrDataString = avrDataString + "23: " + TctMode + " <TCT mode>" + vbNewLine
 
         '0=map sw 1, 1=map sw 2
-        Dim TpsMapSw As String = CStr(0)
+        Dim TpsMapSw As String = "0"
         If Form1.IgnMapSw.Checked = True Then
-            TpsMapSw = CStr(1)
+            TpsMapSw = "1"
         End If
         avrDataString = avrDataString + "24: " + TpsMapSw + " <ign sw>" + vbNewLine
 
@@ -375,9 +375,9 @@ Partial Module pdci20V_mod
         avrDataString = avrDataString + "29: " + datapjon + " " + datapjoff + " " + datatpson + " " + datatpsoff + " <power jet 2>" + vbNewLine
 
         'solenoid type
-        Dim SolType As String = CStr(0)
+        Dim SolType As String = "0"
         If Form1.DutySolenoidEnable.Checked = True Then
-            SolType = CStr(1)
+            SolType = "1"
         End If
         ' 1 means DutySolenoidEnable is checked. The label calls this an output type, so 0 and 1
         ' select between two types rather than off and on.
@@ -399,9 +399,9 @@ Partial Module pdci20V_mod
         avrDataString = avrDataString + "2e: " + PvDeviation + " <pv deviation>" + vbNewLine
 
         'power up test
-        Dim PowerUpTest As String = CStr(0)
+        Dim PowerUpTest As String = "0"
         If Form1.PowerUpTest.Checked = True Then
-            PowerUpTest = CStr(1)
+            PowerUpTest = "1"
         End If
         avrDataString = avrDataString + "2f: " + PowerUpTest + " <pv test>" + vbNewLine
 
@@ -533,11 +533,11 @@ Partial Module pdci20V_mod
         avrDataString = avrDataString + "3a: " + datapv1 + " " + datapv2 + " " + datapv3 + " " + datapv4 + " " + datapv5 + " " + datapv6 + " " + datapv7 + " " + datapv8 + " <pv rev #5>" + vbNewLine
 
         '0=map sw 1, 1=map sw 2
-        Dim PvMapSw As String = CStr(0)
+        Dim PvMapSw As String = "0"
         ' 3b is the last key, and keys run from 00 with no gaps. A row added after this one would
         ' take 3c, which leaves every existing key with its current content.
         If Form1.PvMapSw.Checked = True Then
-            PvMapSw = CStr(1)
+            PvMapSw = "1"
         End If
         avrDataString = avrDataString + "3b: " + PvMapSw + " <pv sw>" + vbNewLine
 

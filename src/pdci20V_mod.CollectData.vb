@@ -341,11 +341,11 @@ Partial Module pdci20V_mod
         avrDataString = avrDataString + "23: " + TctMode + " <TCT mode>" + vbNewLine
 
         '0=map sw 1, 1=map sw 2
-        Dim TpsMapSw As String = "0"
+        Dim IgnMapSw As String = "0"
         If Form1.IgnMapSw.Checked = True Then
-            TpsMapSw = "1"
+            IgnMapSw = "1"
         End If
-        avrDataString = avrDataString + "24: " + TpsMapSw + " <ign sw>" + vbNewLine
+        avrDataString = avrDataString + "24: " + IgnMapSw + " <ign sw>" + vbNewLine
 
         ' Advance is reused for keys 25 to 27. The culture rule for the decimal separator on key
         ' 05 applies to all three.

@@ -16,7 +16,7 @@ Partial Module pdci20V_mod
         Dim dataPosition_tmp As UInt32
         Dim dataLength_tmp As UInt32
         ' i never goes above 11, well within the Byte range.
-        Dim i, j, k As Byte
+        Dim i As Byte
 
         ' The flag is reset before any lookup so that a fault left from an earlier read does not
         ' trigger the warning for this one. This sub never sets it to 1 itself, so anything that
